@@ -24,4 +24,32 @@ Partial Class MainWindow
 
     End Sub
 
+    ''' <summary>
+    ''' Draws each pointable as a dot; a touching one picks the image under it for the circle gesture.
+    ''' </summary>
+    Private Sub Update(sender As Object, e As EventArgs)
+        paintCanvas.Strokes.Clear()
+        Dim frame As Leap.Frame = leapController.Frame()
+        For Each pointable As Pointable In frame.Pointables
+            Dim normalized As Leap.Vector = frame.InteractionBox.NormalizePoint(pointable.StabilizedTipPosition)
+            ' Leap's y grows upwards, the window's downwards.
+            x = normalized.x * windowWidth
+            y = windowHeight - normalized.y * windowHeight
+
+            Dim dot As DrawingAttributes = touchIndicator.Clone()
+            Select Case pointable.TouchZone
+                Case Pointable.Zone.ZONE_HOVERING
+                    dot.Color = Color.FromArgb(255 * (1 - pointable.TouchDistance), 0, 255, 0)
+                Case Pointable.Zone.ZONE_TOUCHING
+                    dot.Color = Color.FromArgb(-255 * pointable.TouchDistance, 255, 0, 0)
+                    Module1.Index = If(x < windowWidth / 2, 1, 2)
+                Case Else
+                    dot.Color = Color.FromArgb(30, 0, 0, 255)
+            End Select
+
+            touchPoint = New StylusPoint(x, y)
+            paintCanvas.Strokes.Add(New Stroke(New StylusPointCollection({touchPoint}), dot))
+        Next
+    End Sub
+
 End Class

@@ -1,0 +1,3 @@
+Public Enum CircleEnum
+    Circle
+End Enum
