@@ -8,7 +8,7 @@ Public Class CircleModel
     ''' One counter serves both images, so after Index changes the other image continues from the
     ''' last angle, not from zero.
     ''' </summary>
-    Private no As Integer = 0
+    Private nextAngle As Integer = 0
 
     Private ctlr As New Controller
     Private listener As New LeapListener
@@ -49,11 +49,11 @@ Public Class CircleModel
                     Case 1
                         ' The angle is assigned before the increment, so the first gesture sets 0
                         ' and the second sets 10.
-                        ImageAngle = no
-                        no += 10
+                        ImageAngle = nextAngle
+                        nextAngle += 10
                     Case 2
-                        ImageAngle2 = no
-                        no += 10
+                        ImageAngle2 = nextAngle
+                        nextAngle += 10
                 End Select
 
         End Select
