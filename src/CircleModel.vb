@@ -40,8 +40,8 @@ Public Class CircleModel
         End Set
     End Property
 
-    Private Sub CircleAction(sd As CircleEnum)
-        Select Case sd
+    Private Sub CircleAction(kind As CircleEnum)
+        Select Case kind
             Case CircleEnum.Circle
                 ' Index values other than 1 or 2, including the default 0, turn nothing and leave
                 ' the counter unchanged.

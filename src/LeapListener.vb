@@ -30,17 +30,17 @@ Public Class LeapListener
         End If
     End Sub
 
-    Delegate Sub CircleEvent(sd As CircleEnum)
+    Delegate Sub CircleEvent(kind As CircleEnum)
     Event LeapCircle As CircleEvent
 
-    Private Sub CircleAction(fingers As FingerList, sd As CircleEnum)
+    Private Sub CircleAction(fingers As FingerList, kind As CircleEnum)
         fingersCount = fingers.Count
 
         ' Only exactly one finger on the first hand counts, and any other count is ignored.
         If fingersCount = 1 Then
 
 
-            Select Case sd
+            Select Case kind
                 Case CircleEnum.Circle
                     RaiseEvent LeapCircle(CircleEnum.Circle)
             End Select
